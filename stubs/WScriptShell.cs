@@ -1,0 +1,17 @@
+// Stand-in for Windows Script Host's WScript.Shell COM object, compiled into RefreshDrivers off
+// Windows, where Interaction.CreateObject finds it by its ProgId. regsvr32 and COM registration do
+// not exist here: Run only says which command it was asked to run.
+using System;
+using System.Runtime.InteropServices;
+
+namespace Stubs;
+
+[ProgId("WScript.Shell")]
+public class WScriptShell
+{
+	public int Run(string command)
+	{
+		Console.WriteLine("WScript.Shell runs: " + command);
+		return 0;
+	}
+}
