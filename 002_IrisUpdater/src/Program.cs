@@ -42,8 +42,10 @@ namespace Iris_Updater
                         {
                             // Keeps only the text after MsiExec.exe, e.g. "MsiExec.exe /X{...}"
                             // gives "/X{...}", and adds quiet flags so the removal runs without
-                            // prompts.
+                            // prompts. An entry that records /I{...} (install or repair) is turned
+                            // into /X{...}, so the product is removed and not repaired.
                             string MsiArguments = UninstallString.Substring(UninstallString.IndexOf("MsiExec.exe", StringComparison.Ordinal) + "MsiExec.exe".Length).TrimStart('"').Trim();
+                            if (MsiArguments.StartsWith("/I", StringComparison.OrdinalIgnoreCase)) MsiArguments = "/X" + MsiArguments.Substring(2);
                             Process UninstallProcess = new Process();
                             UninstallProcess.StartInfo.FileName = Environment.SystemDirectory.ToString() + @"\msiexec.exe";
                             UninstallProcess.StartInfo.WorkingDirectory = Environment.SystemDirectory.ToString();

@@ -13,9 +13,12 @@ public class IrisUpdaterTests : System.IDisposable
 
     public void Dispose() => program.Dispose();
 
-    [Fact]
-    public void RemovesTheInstalledDriverThenStartsTheNewPackage()
+    // Installer entries often record the install/repair switch /I as their removal command.
+    [Theory, InlineData("/X"), InlineData("/I")]
+    public void RemovesTheInstalledDriverThenStartsTheNewPackage(string recordedSwitch)
     {
+        var entry = Path.Combine(program.Hive, IrisEntry, "values.xml");
+        File.WriteAllText(entry, File.ReadAllText(entry).Replace("MsiExec.exe /X", "MsiExec.exe " + recordedSwitch));
         var output = program.Run();
         Assert.Contains("Found Version 2.1.0", output);
         Assert.Contains("msiexec /X{B9EEAD6E-1B9F-4233-917D-CED6E2C41271} /quiet /norestart", output);
