@@ -18,7 +18,7 @@ namespace Iris_Updater
             string DisplayName = "Iris Intraoral Camera Driver";
             string regCurrVersion = @"SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall";
             RegistryKey rk = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(regCurrVersion);
-            string[] installedfolders = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(regCurrVersion).GetSubKeyNames();
+            string[] installedfolders = rk.GetSubKeyNames();
             Console.WriteLine("Searching Registry for a Previous Iris Camera Installation");
             Thread.Sleep(1000);
             foreach (string s in installedfolders)
@@ -64,7 +64,9 @@ namespace Iris_Updater
                 {
 
                 }
+                InstalledPrograms?.Close();
             }
+            rk.Close();
 
             //Begin the x64 or x86 Driver Install
             try
@@ -91,9 +93,10 @@ namespace Iris_Updater
                     
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-
+                Console.WriteLine("Could not start the installer: " + ex.Message);
+                Environment.ExitCode = 1;
             }
         }
     }
