@@ -86,10 +86,10 @@ internal sealed class Module1
 			Console.BackgroundColor = ConsoleColor.Black;
 			Console.WriteLine("Registering Video Filter");
 			Thread.Sleep(2500);
-			// The last argument of the late-bound Run call is true, so the script host waits for
-			// regsvr32 to finish before the driver update starts. The /s switch suppresses
-			// regsvr32's own dialog boxes.
-			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[1] { "C:/Windows/Syswow64/regsvr32.exe /s netvecam.ax" }, null, null, null, true);
+			// Run's third argument (waitOnReturn) is true, so the script host waits for regsvr32 to
+			// finish before the driver update starts; 1 is the usual window style. The /s switch
+			// suppresses regsvr32's own dialog boxes.
+			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[3] { "C:/Windows/Syswow64/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
 			var process = new System.Diagnostics.Process();
 			// Devcon.exe and the INF file are given without a path, so they are looked up relative
 			// to the working directory and the usual search rules.
@@ -122,7 +122,7 @@ internal sealed class Module1
 			Console.ForegroundColor = ConsoleColor.Magenta;
 			Console.BackgroundColor = ConsoleColor.Black;
 			Console.WriteLine("x86 Architecture detected");
-			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[1] { "C:/Windows/system32/regsvr32.exe /s netvecam.ax" }, null, null, null, true);
+			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[3] { "C:/Windows/system32/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
 			var process = new System.Diagnostics.Process();
 			process.StartInfo.FileName = "Devcon.exe";
 			process.StartInfo.Arguments = "update NET_2860.inf USB\\VID_EB1A&PID_2860";
