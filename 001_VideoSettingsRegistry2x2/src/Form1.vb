@@ -65,7 +65,7 @@ Public Class Form1
         If BottomLeftRadioButton.Checked Then
             ' CreateSubKey works relative to HKEY_CURRENT_USER, while the SetValue calls give the
             ' full path from the hive name. Both must name the same key.
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             ' Values are passed as strings but written as DWord, so each is converted to a 32-bit
             ' integer when stored. A string that is not a whole number makes SetValue throw.
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
@@ -84,7 +84,7 @@ Public Class Form1
             MessageBox.Show("Your settings have been applied." + Environment.NewLine + "You are golden, my friend.", "El Dorado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf TopLeftRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "109", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "174", Microsoft.Win32.RegistryValueKind.DWord)
@@ -99,7 +99,7 @@ Public Class Form1
             MessageBox.Show("Your settings have been applied." + Environment.NewLine + "You have impeccable taste.", "Vernon Hills", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf TopRightRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "120", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "130", Microsoft.Win32.RegistryValueKind.DWord)
@@ -114,7 +114,7 @@ Public Class Form1
             MessageBox.Show("Your settings have been applied." + Environment.NewLine + "You are obviously quite refined.", "Québec", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         ElseIf BottomRightRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "128", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "128", Microsoft.Win32.RegistryValueKind.DWord)
@@ -152,7 +152,7 @@ Public Class Form1
         ' Each branch must hold the same values as its counterpart in ApplyButton_Click, or OK and
         ' Apply store different settings for the same preset.
         If BottomLeftRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "120", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "150", Microsoft.Win32.RegistryValueKind.DWord)
@@ -166,7 +166,7 @@ Public Class Form1
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Hide Device Msg", "0", Microsoft.Win32.RegistryValueKind.DWord)
 
         ElseIf TopLeftRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "109", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "174", Microsoft.Win32.RegistryValueKind.DWord)
@@ -180,7 +180,7 @@ Public Class Form1
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Hide Device Msg", "0", Microsoft.Win32.RegistryValueKind.DWord)
 
         ElseIf TopRightRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "120", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "130", Microsoft.Win32.RegistryValueKind.DWord)
@@ -194,7 +194,7 @@ Public Class Form1
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Hide Device Msg", "0", Microsoft.Win32.RegistryValueKind.DWord)
 
         ElseIf BottomRightRadioButton.Checked Then
-            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0")
+            My.Computer.Registry.CurrentUser.CreateSubKey("Software\NetEmpiaCam\VideoProcAmp0").Close()
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "ActivatedHue", "0", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Brightness", "128", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\NetEmpiaCam\VideoProcAmp0", "Contrast", "128", Microsoft.Win32.RegistryValueKind.DWord)
