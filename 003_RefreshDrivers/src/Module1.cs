@@ -1,5 +1,4 @@
 using System;
-using System.Runtime.CompilerServices;
 using System.Threading;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
@@ -89,7 +88,7 @@ internal sealed class Module1
 			// Run's third argument (waitOnReturn) is true, so the script host waits for regsvr32 to
 			// finish before the driver update starts; 1 is the usual window style. The /s switch
 			// suppresses regsvr32's own dialog boxes.
-			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[3] { "C:/Windows/Syswow64/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
+			NewLateBinding.LateCall(Interaction.CreateObject("WScript.Shell"), null, "Run", new object[] { "C:/Windows/Syswow64/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
 			var process = new System.Diagnostics.Process();
 			// Devcon.exe and the INF file are given without a path, so they are looked up relative
 			// to the working directory and the usual search rules.
@@ -122,7 +121,7 @@ internal sealed class Module1
 			Console.ForegroundColor = ConsoleColor.Magenta;
 			Console.BackgroundColor = ConsoleColor.Black;
 			Console.WriteLine("x86 Architecture detected");
-			NewLateBinding.LateCall(RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell")), null, "Run", new object[3] { "C:/Windows/system32/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
+			NewLateBinding.LateCall(Interaction.CreateObject("WScript.Shell"), null, "Run", new object[] { "C:/Windows/system32/regsvr32.exe /s netvecam.ax", 1, true }, null, null, null, true);
 			var process = new System.Diagnostics.Process();
 			process.StartInfo.FileName = "Devcon.exe";
 			process.StartInfo.Arguments = "update NET_2860.inf USB\\VID_EB1A&PID_2860";
@@ -158,7 +157,7 @@ internal sealed class Module1
 		Console.WriteLine("Preparing to reapply video preferences...");
 		// The key is created first in case the driver reinstall removed it, so the SetValue calls
 		// below have somewhere to write.
-		_ = MyComputer.Registry.CurrentUser.CreateSubKey("Software\\NetEmpiaCam\\VideoProcAmp0");
+		MyComputer.Registry.CurrentUser.CreateSubKey("Software\\NetEmpiaCam\\VideoProcAmp0");
 		// Every value is written as a DWord whether or not it existed before, so after a run all
 		// eleven names are present under the key.
 		MyComputer.Registry.SetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp0", "ActivatedHue", activatedHue, RegistryValueKind.DWord);
@@ -182,8 +181,7 @@ internal sealed class Module1
 		// The services are looked up by exact name with an ordinal comparison. If neither name
 		// exists, both loops end without doing anything and print nothing.
 		var services = System.ServiceProcess.ServiceController.GetServices();
-		var array = services;
-		foreach (var service1 in array)
+		foreach (var service1 in services)
 		{
 			if (string.CompareOrdinal(service1.ServiceName, "NET Service 1.02") == 0)
 			{
@@ -211,7 +209,7 @@ internal sealed class Module1
 				break;
 			}
 		}
-		foreach (var service4 in array)
+		foreach (var service4 in services)
 		{
 			if (string.CompareOrdinal(service4.ServiceName, "NET Service 4.02") == 0)
 			{
