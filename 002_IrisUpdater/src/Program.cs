@@ -1,5 +1,4 @@
 using System;
-using System.Linq;
 using System.Diagnostics;
 using System.Threading;
 using Microsoft.Win32;
@@ -47,8 +46,8 @@ namespace Iris_Updater
                             string MsiArguments = UninstallString.Substring(UninstallString.IndexOf("MsiExec.exe", StringComparison.Ordinal) + "MsiExec.exe".Length).TrimStart('"').Trim();
                             if (MsiArguments.StartsWith("/I", StringComparison.OrdinalIgnoreCase)) MsiArguments = "/X" + MsiArguments.Substring(2);
                             Process UninstallProcess = new Process();
-                            UninstallProcess.StartInfo.FileName = Environment.SystemDirectory.ToString() + @"\msiexec.exe";
-                            UninstallProcess.StartInfo.WorkingDirectory = Environment.SystemDirectory.ToString();
+                            UninstallProcess.StartInfo.FileName = Environment.SystemDirectory + @"\msiexec.exe";
+                            UninstallProcess.StartInfo.WorkingDirectory = Environment.SystemDirectory;
                             UninstallProcess.StartInfo.Arguments = MsiArguments + " /quiet /norestart";
                             UninstallProcess.Start();
                             // Waits for the removal to finish before the new installer starts, so
